@@ -418,7 +418,7 @@ Public Class BarcodeDesign
         AddHandler lb.MouseUp, AddressOf lb_MouseUp
 
         '================================================
-        Dim bmp As New System.Drawing.Bitmap(Form1.strpath & "\logo.png")
+        Dim bmp As New System.Drawing.Bitmap(IO.Path.Combine(Form1.strpath, "logo.png"))
 
         lb.BackgroundImage = bmp
         lb.Height = lb.Width
@@ -1072,6 +1072,7 @@ simpan:
             If count = "" Then
                 Exit Sub
             End If
+            tesPrintCount = count
         End If
         ' Forces a page break after the first detail row, so a test print always goes through the
         ' paging code.
@@ -1093,7 +1094,7 @@ simpan:
 
                 Dim btPage As Button = ob
                 Dim rec = New System.Drawing.Rectangle(btPage.Left, btPage.Top, btPage.Width, btPage.Height)
-                Dim strF = New StringFormat
+                Dim strF = New StringFormat(StringFormatFlags.NoClip)
                 strF.Alignment = StringAlignment.Center
                 strF.LineAlignment = StringAlignment.Center
                 e.Graphics.DrawString("Page " + PageNumber.ToString + " of " + PageTotal.ToString, New Font(btPage.Font.FontFamily, btPage.Font.Size, btPage.Font.Style), Brushes.Black, rec, strF)
@@ -1170,7 +1171,7 @@ simpan:
 
             End Try
 
-            Dim strF2 = New StringFormat
+            Dim strF2 = New StringFormat(StringFormatFlags.NoClip)
             strF2.Alignment = StringAlignment.Center
             strF2.LineAlignment = StringAlignment.Center
             e.Graphics.DrawString(Hdd, New Font(fontD.FontFamily, HeaderSize, fontD.Style), Brushes.Black, rekL, strF2)
@@ -1202,7 +1203,7 @@ simpan:
                 Dim rek As New Rectangle(X, Y, wCol(Col), RowHeight)
                 e.Graphics.DrawRectangle(New Pen(Brushes.Black, BorderSize), rek)
 
-                Dim strF2 = New StringFormat
+                Dim strF2 = New StringFormat(StringFormatFlags.NoClip)
                 If Col = 1 Then
                     strF2.Alignment = StringAlignment.Center
                 Else
@@ -1259,10 +1260,11 @@ simpan:
     Private Sub Print_Report_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles Print_Report.PrintPage
 
         ' Each control is printed at its panel coordinates, which line up with the page units
-        ' through the 39.44 factor.
+        ' through the 39.44 factor. Text is drawn with NoClip, since Mono's GDI+ clips printed text
+        ' to its rectangle in device units and loses it.
         For Each ob In Panel1.Controls
             Dim rek As New Rectangle(ob.left, ob.top, ob.width, ob.height)
-            Dim strF2 = New StringFormat
+            Dim strF2 = New StringFormat(StringFormatFlags.NoClip)
             If ob.TextAlign = System.Drawing.ContentAlignment.MiddleCenter Then
                 strF2.Alignment = StringAlignment.Center
                 strF2.LineAlignment = StringAlignment.Center
@@ -1293,7 +1295,7 @@ simpan:
                 Case "logo"
                     Dim myImage2 As Bitmap
                     ' The logo file is read again for every page printed.
-                    myImage2 = New Bitmap(Form1.strpath & "\logo.png")
+                    myImage2 = New Bitmap(IO.Path.Combine(Form1.strpath, "logo.png"))
                     e.Graphics.DrawImage(myImage2, rek)
                 Case "barcodeQR"
                     ' A barcode with empty text is not printed. The preview image from NewBarcode
