@@ -11,20 +11,13 @@ Namespace MW6
         Protected MustOverride Function NewWriter() As BarcodeWriter
 
         ''' <summary>
-        ''' The text that the writer encodes: Data, unless a symbology reads a mark in it.
-        ''' </summary>
-        Protected Overridable Function Content() As String
-            Return Data
-        End Function
-
-        ''' <summary>
         ''' The symbol asked at the smallest size, which ZXing draws at one pixel a module.
         ''' </summary>
         Private Function Natural() As BitMatrix
             Dim bw As BarcodeWriter = NewWriter()
             bw.Options.Width = 1
             bw.Options.Height = 1
-            Return bw.Encode(Content())
+            Return bw.Encode(Data)
         End Function
 
         ''' <summary>
@@ -58,7 +51,7 @@ Namespace MW6
             Dim bw As BarcodeWriter = NewWriter()
             bw.Options.Width = Width
             bw.Options.Height = Height
-            Using bmp As Bitmap = bw.Write(Content())
+            Using bmp As Bitmap = bw.Write(Data)
                 bmp.Save(stream, format)
             End Using
             stream.Position = 0
