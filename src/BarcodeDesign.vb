@@ -1097,10 +1097,22 @@ simpan:
                 Dim strF = New StringFormat(StringFormatFlags.NoClip)
                 strF.Alignment = StringAlignment.Center
                 strF.LineAlignment = StringAlignment.Center
-                e.Graphics.DrawString("Page " + PageNumber.ToString + " of " + PageTotal.ToString, New Font(btPage.Font.FontFamily, btPage.Font.Size, btPage.Font.Style), Brushes.Black, rec, strF)
+                e.Graphics.DrawString("Page " + PageNumber.ToString + " of " + PageTotal.ToString, New Font(btPage.Font.FontFamily, btPage.Font.Size, btPage.Font.Style), Brushes.Black, TextRect(rec), strF)
             End If
         Next
     End Sub
+
+    ''' <summary>
+    ''' The rectangle of printed text. Mono's GDI+ places printed text in points, not in the page's
+    ''' hundredths of an inch, and clips it to the rectangle in page units, so there the rectangle
+    ''' is scaled to points and the text is drawn with NoClip.
+    ''' </summary>
+    Function TextRect(rec As Rectangle) As RectangleF
+        If Type.GetType("Mono.Runtime") Is Nothing Then
+            Return rec
+        End If
+        Return New RectangleF(rec.X * 0.72F, rec.Y * 0.72F, rec.Width * 0.72F, rec.Height * 0.72F)
+    End Function
 
     Sub DrawDetailDN(ByVal rec As System.Drawing.Rectangle, ByVal setting As String, ByVal e As System.Drawing.Printing.PrintPageEventArgs, fontD As Font)
         ' Everything after #DETAILDN# in the label text is a JSON object holding HeaderHeight,
@@ -1174,7 +1186,7 @@ simpan:
             Dim strF2 = New StringFormat(StringFormatFlags.NoClip)
             strF2.Alignment = StringAlignment.Center
             strF2.LineAlignment = StringAlignment.Center
-            e.Graphics.DrawString(Hdd, New Font(fontD.FontFamily, HeaderSize, fontD.Style), Brushes.Black, rekL, strF2)
+            e.Graphics.DrawString(Hdd, New Font(fontD.FontFamily, HeaderSize, fontD.Style), Brushes.Black, TextRect(rekL), strF2)
 
             X = rekL.Right
         Next
@@ -1214,15 +1226,15 @@ simpan:
                 ' margin 4, the text spans 14 to 106, and the next column starts at 106 + 4 = 110,
                 ' which is X + width.
                 rek = New Rectangle(X + cellMargin, Y, wCol(Col) - (cellMargin * 2), RowHeight)
-                e.Graphics.DrawString(strIsi, New Font(fontD.FontFamily, RowSize, fontD.Style), Brushes.Black, rek, strF2)
+                e.Graphics.DrawString(strIsi, New Font(fontD.FontFamily, RowSize, fontD.Style), Brushes.Black, TextRect(rek), strF2)
                 X = rek.Right + cellMargin
             Next
             X = rec.Left
             Y = Y + RowHeight
             ' A page ends when one more row would cross the bottom of the table rectangle, or
-            ' after the first row of a test print. Setting HasMorePages makes PrintPage run again,
-            ' so every static element is drawn on each page.
-            If Y + RowHeight > rec.Bottom Or demoDouble = True Then
+            ' after the first row of a test print, unless no row is left. Setting HasMorePages
+            ' makes PrintPage run again, so every static element is drawn on each page.
+            If (Y + RowHeight > rec.Bottom Or demoDouble = True) And i < jumR Then
                 demoDouble = False
                 e.HasMorePages = True
                 If StartRow = 1 Then
@@ -1260,8 +1272,7 @@ simpan:
     Private Sub Print_Report_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles Print_Report.PrintPage
 
         ' Each control is printed at its panel coordinates, which line up with the page units
-        ' through the 39.44 factor. Text is drawn with NoClip, since Mono's GDI+ clips printed text
-        ' to its rectangle in device units and loses it.
+        ' through the 39.44 factor.
         For Each ob In Panel1.Controls
             Dim rek As New Rectangle(ob.left, ob.top, ob.width, ob.height)
             Dim strF2 = New StringFormat(StringFormatFlags.NoClip)
@@ -1287,7 +1298,7 @@ simpan:
                         If ob.text.ToString <> "#PAGE#" Then
 
 
-                            e.Graphics.DrawString(ob.text, New Font(bt.Font.FontFamily, bt.Font.Size, bt.Font.Style), Brushes.Black, rek, strF2)
+                            e.Graphics.DrawString(ob.text, New Font(bt.Font.FontFamily, bt.Font.Size, bt.Font.Style), Brushes.Black, TextRect(rek), strF2)
                         End If
 
                     End If

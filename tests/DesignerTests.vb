@@ -272,10 +272,6 @@ Public Class DesignerTests
         Assert.Equal({20.0F, 20.0F, qrFont.Size}, {a.Font.Size, b.Font.Size, qr.Font.Size})
     End Sub
 
-    Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
     <Fact>
     Sub PageSettingSizesThePanel()
         NewDataFolder()

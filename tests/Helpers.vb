@@ -28,6 +28,10 @@ Module Helpers
         Return CType(frm.Controls.Find(name, True)(0), T)
     End Function
 
+    Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
     Sub Click(frm As Form, name As String)
         Find(Of Button)(frm, name).PerformClick()
         Application.DoEvents()

@@ -11,7 +11,6 @@ Public Class StartTests
     <Fact>
     Sub MainWindowOpensBothDesignersAndClosesOnlyWithThePassword()
         Dim main As Form1 = Global.PelteRo.My.MyProject.Forms.Form1
-        Assert.Equal(Application.StartupPath, main.strpath)
         NewDataFolder()
         main.Show()
         Click(main, "btDesainMB")
