@@ -24,16 +24,12 @@ Module Helpers
         Return frm
     End Function
 
-    Function Find(Of T As Control)(frm As Form, name As String) As T
-        Return CType(frm.Controls.Find(name, True)(0), T)
-    End Function
-
     Function AllControls(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
     Sub Click(frm As Form, name As String)
-        Find(Of Button)(frm, name).PerformClick()
+        CType(frm.Controls.Find(name, True)(0), Button).PerformClick()
         Application.DoEvents()
     End Sub
 
