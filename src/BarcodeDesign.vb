@@ -98,6 +98,8 @@ Public Class BarcodeDesign
     End Sub
     Dim obj, LastObj
     Private Sub lb_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' Mono gives a clicked button no focus, so the keys would not reach ProcessCmdKey after a dialog.
+        sender.Focus()
         obj = sender
         LastObj = sender
         gerak = False
