@@ -778,7 +778,9 @@ simpan:
         End If
     End Sub
     Sub CopyBt()
-        For Each ob In Panel1.Controls
+        ' The loop walks a snapshot of the controls, because BringToFront moves each new copy to
+        ' index 0 and would shift the originals still to come.
+        For Each ob In New ArrayList(Panel1.Controls)
             Dim oT As Button = ob
             If oT.FlatAppearance.BorderSize = 1 Then
                 Dim bN As Button
@@ -800,8 +802,8 @@ simpan:
                 bN.Top = ob.top + 20
                 bN.Width = ob.width
                 bN.Height = ob.height
-                ' New copies are marked with border 2 so this loop does not copy them again. They
-                ' become the selection once the loop finishes.
+                ' New copies are marked with border 2. They become the selection once the loop
+                ' finishes.
                 bN.FlatAppearance.BorderSize = 2
                 oT.FlatAppearance.BorderSize = 0
                 setPosTag(bN)
