@@ -56,6 +56,7 @@ Public Class BarcodeDesign
         Dim g As Graphics
         g = Graphics.FromImage(img)
         g.Clear(Color.Gray)
+        g.Dispose()
         line.BackgroundImage = img
         line.BackgroundImageLayout = ImageLayout.Stretch
 
@@ -195,6 +196,7 @@ Public Class BarcodeDesign
                 If FrmCustom.OK Then
                     sender.text = FrmCustom.Val
                 End If
+                FrmCustom.Dispose()
             End If
 
         End If
@@ -878,7 +880,7 @@ simpan:
                             Case ""
                                 lb = NewLabel()
                                 Dim tLb As Button = lb
-                                Dim fsize As Int16 = .item("FontSize")
+                                Dim fsize As Single = .item("FontSize")
                                 Dim FT As FontStyle = FontStyle.Regular
                                 Try
                                     FT = Int(.item("FontTipe"))
@@ -1171,7 +1173,9 @@ simpan:
             End If
 
             Dim rekL As New Rectangle(X, Y, wCol(Col), HeaderHeight)
-            e.Graphics.DrawRectangle(New Pen(Brushes.Black, BorderSize), rekL)
+            Using pen As New Pen(Brushes.Black, BorderSize)
+                e.Graphics.DrawRectangle(pen, rekL)
+            End Using
             Dim Hdd As String = "COL " & Col.ToString
             Try
                 Hdd = dtDetailDN.Columns(Col - 1).ColumnName.ToUpper
@@ -1190,7 +1194,9 @@ simpan:
             Dim strF2 = New StringFormat(StringFormatFlags.NoClip)
             strF2.Alignment = StringAlignment.Center
             strF2.LineAlignment = StringAlignment.Center
-            e.Graphics.DrawString(Hdd, New Font(fontD.FontFamily, HeaderSize, fontD.Style), Brushes.Black, TextRect(rekL), strF2)
+            Using fnt As New Font(fontD.FontFamily, HeaderSize, fontD.Style)
+                e.Graphics.DrawString(Hdd, fnt, Brushes.Black, TextRect(rekL), strF2)
+            End Using
 
             X = rekL.Right
         Next
@@ -1217,7 +1223,9 @@ simpan:
                 End If
 
                 Dim rek As New Rectangle(X, Y, wCol(Col), RowHeight)
-                e.Graphics.DrawRectangle(New Pen(Brushes.Black, BorderSize), rek)
+                Using pen As New Pen(Brushes.Black, BorderSize)
+                    e.Graphics.DrawRectangle(pen, rek)
+                End Using
 
                 Dim strF2 = New StringFormat(StringFormatFlags.NoClip)
                 If Col = 1 Then
@@ -1230,7 +1238,9 @@ simpan:
                 ' margin 4, the text spans 14 to 106, and the next column starts at 106 + 4 = 110,
                 ' which is X + width.
                 rek = New Rectangle(X + cellMargin, Y, wCol(Col) - (cellMargin * 2), RowHeight)
-                e.Graphics.DrawString(strIsi, New Font(fontD.FontFamily, RowSize, fontD.Style), Brushes.Black, TextRect(rek), strF2)
+                Using fnt As New Font(fontD.FontFamily, RowSize, fontD.Style)
+                    e.Graphics.DrawString(strIsi, fnt, Brushes.Black, TextRect(rek), strF2)
+                End Using
                 X = rek.Right + cellMargin
             Next
             X = rec.Left
@@ -1242,10 +1252,12 @@ simpan:
                 demoDouble = False
                 e.HasMorePages = True
                 If StartRow = 1 Then
-                    ' The total is taken only on the first page, from the rows that fit on it.
-                    ' With 25 rows and 10 per page, 25 \ 10 = 2 with remainder 5, giving 3 pages.
-                    PageTotal = jumR \ i
-                    If jumR Mod i > 0 Then
+                    ' The total is taken only on the first page: its i rows, then the rest at the
+                    ' rows that fit a page, which a test print's early break leaves out of i. With
+                    ' 25 rows and 10 per page, 1 + 15 \ 10 = 2 with remainder 5, giving 3 pages.
+                    Dim perPage As Int16 = Math.Max(1, (rec.Height - HeaderHeight) \ Math.Max(1, RowHeight))
+                    PageTotal = 1 + (jumR - i) \ perPage
+                    If (jumR - i) Mod perPage > 0 Then
                         PageTotal += 1
                     End If
                 End If
@@ -1312,6 +1324,7 @@ simpan:
                     ' The logo file is read again for every page printed.
                     myImage2 = New Bitmap(IO.Path.Combine(Form1.strpath, "logo.png"))
                     e.Graphics.DrawImage(myImage2, rek)
+                    myImage2.Dispose()
                 Case "barcodeQR"
                     ' A barcode with empty text is not printed. The preview image from NewBarcode
                     ' appears only in the designer.
