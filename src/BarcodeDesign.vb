@@ -76,7 +76,7 @@ Public Class BarcodeDesign
         Return line
     End Function
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btLabel.Click
+    Private Sub btLabel_Click(sender As Object, e As EventArgs) Handles btLabel.Click
         NewLabel()
     End Sub
     Private Sub lb_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -819,7 +819,7 @@ simpan:
         Next
 
     End Sub
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         CopyBt()
     End Sub
     Sub DeleteBt()
