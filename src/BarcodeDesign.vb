@@ -266,13 +266,11 @@ Public Class BarcodeDesign
                     Dim resizeX As Int16 = MousePosition.X - minX
                     Dim resizeY As Int16 = MousePosition.Y - minY
                     Dim BT As Button = obj
-                    Dim Xplus As Int16 = 0
                     Dim OriSize As DataTable = obj.tag
                     Select Case BT.Name
                         Case "linevertical"
                             obj.height = resizeY
                             If resizetipe = "y2" Then
-                                Dim widthPlus As Decimal = (Int(OriSize.Rows(0).Item("X"))) + (Int(OriSize.Rows(0).Item("Width")))
                                 obj.top = (MousePosition.Y - minY) + OriSize.Rows(0).Item("Y")
                                 obj.height = (OriSize.Rows(0).Item("Y") - obj.top) + OriSize.Rows(0).Item("Height")
                             End If
@@ -281,7 +279,6 @@ Public Class BarcodeDesign
                             End If
                         Case "linehorizontal"
                             If resizetipe = "x2" Then
-                                Dim widthPlus As Decimal = (Int(OriSize.Rows(0).Item("Y"))) + (Int(OriSize.Rows(0).Item("Height")))
                                 obj.left = (MousePosition.X - minX) + OriSize.Rows(0).Item("X")
                                 obj.width = (OriSize.Rows(0).Item("X") - obj.left) + OriSize.Rows(0).Item("Width")
                             End If
@@ -291,7 +288,7 @@ Public Class BarcodeDesign
                         Case Else
 
                             If resizetipe = "x2" Then
-                                Dim widthPlus As Decimal = (Int(OriSize.Rows(0).Item("Y"))) + (Int(OriSize.Rows(0).Item("Height")))
+                                Dim heightPlus As Decimal = (Int(OriSize.Rows(0).Item("Y"))) + (Int(OriSize.Rows(0).Item("Height")))
                                 obj.left = (MousePosition.X - minX) + OriSize.Rows(0).Item("X")
                                 obj.width = (OriSize.Rows(0).Item("X") - obj.left) + OriSize.Rows(0).Item("Width")
                                 ' QR and DataMatrix stay square. The bottom edge is held at its
@@ -299,7 +296,7 @@ Public Class BarcodeDesign
                                 ' moves.
                                 If BT.Name = "barcodeQR" Or BT.Name = "barcodeDM" Then
                                     obj.height = obj.width
-                                    obj.top = widthPlus - obj.width
+                                    obj.top = heightPlus - obj.width
                                 End If
                             End If
                             If resizetipe = "y2" Then
@@ -316,20 +313,19 @@ Public Class BarcodeDesign
                             If resizetipe = "xy2" Then
                                 Dim heightPlus As Decimal = (Int(OriSize.Rows(0).Item("Y"))) + (Int(OriSize.Rows(0).Item("Height")))
                                 Dim widthPlus As Decimal = (Int(OriSize.Rows(0).Item("X"))) + (Int(OriSize.Rows(0).Item("Width")))
-                                Dim bT2 As Button = obj
-                                bT2.top = (MousePosition.Y - minY) + OriSize.Rows(0).Item("Y")
-                                bT2.height = heightPlus - bT2.top
-                                bT2.left = (MousePosition.X - minX) + OriSize.Rows(0).Item("X")
-                                bT2.width = widthPlus - bT2.left
-                                If bT2.Name = "barcodeQR" Or bT2.Name = "barcodeDM" Then
+                                BT.top = (MousePosition.Y - minY) + OriSize.Rows(0).Item("Y")
+                                BT.height = heightPlus - BT.top
+                                BT.left = (MousePosition.X - minX) + OriSize.Rows(0).Item("X")
+                                BT.width = widthPlus - BT.left
+                                If BT.Name = "barcodeQR" Or BT.Name = "barcodeDM" Then
                                     ' In a corner drag of a square symbol, the larger dimension
                                     ' wins and the bottom-right corner stays anchored.
-                                    If bT2.width > bT2.height Then
-                                        bT2.height = bT2.width
-                                        bT2.top = heightPlus - bT2.width
+                                    If BT.width > BT.height Then
+                                        BT.height = BT.width
+                                        BT.top = heightPlus - BT.width
                                     Else
-                                        bT2.width = bT2.height
-                                        bT2.left = widthPlus - bT2.height
+                                        BT.width = BT.height
+                                        BT.left = widthPlus - BT.height
                                     End If
                                 End If
 
@@ -391,7 +387,6 @@ Public Class BarcodeDesign
                             HeightPlus = minY - MousePosition.Y
                         End If
                         For Each ob In Panel1.Controls
-                            Dim selisih As Boolean = False
                             If ob.flatappearance.bordersize = 1 Then
                                 Dim OriSize2 As DataTable = ob.tag
                                 If ob.left <> ((MousePosition.X - minX) + OriSize2.Rows(0).Item("X")) Or ob.top <> ((MousePosition.Y - minY) + OriSize2.Rows(0).Item("Y")) Then
@@ -981,16 +976,15 @@ simpan:
             dr.Item("FontFamily") = ob2.Font.FontFamily.ToString
             dr.Item("FontTipe") = Int(ob2.Font.Style)
 
-            Dim ob3 As Button = ob
             ' Only the three middle alignments are saved. Any other TextAlign leaves Alignment
             ' empty.
-            If ob3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter Then
+            If ob2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter Then
                 dr.Item("Alignment") = "Center"
             End If
-            If ob3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft Then
+            If ob2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft Then
                 dr.Item("Alignment") = "Left"
             End If
-            If ob3.TextAlign = System.Drawing.ContentAlignment.MiddleRight Then
+            If ob2.TextAlign = System.Drawing.ContentAlignment.MiddleRight Then
                 dr.Item("Alignment") = "Right"
             End If
             ds.Tables(0).Rows.Add(dr)
