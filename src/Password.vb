@@ -17,7 +17,7 @@ Public Class Password
 
     Private Sub txPassword_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txPassword.KeyPress
 
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             ' Marks Enter as handled so the TextBox does not also process it.
             e.Handled = True
             If txPassword.Text.ToUpper = password.ToUpper Then
