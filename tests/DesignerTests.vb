@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2 to 17: the designer opens a layout, adds elements, and edits them with the mouse, the
+''' The designer opens a layout, adds elements, and edits them with the mouse, the
 ''' keys and its buttons, then saves.
 ''' </summary>
 Public Class DesignerTests

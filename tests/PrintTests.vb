@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 18, Tes Print, and job 19, printing with data, read back from the PDF that the printer
+''' Tes Print, and printing with data, read back from the PDF that the printer
 ''' stand-in writes.
 ''' </summary>
 Public Class PrintTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 0, the main window, and job 1, the Password dialog.
+''' The main window, and the Password dialog.
 ''' </summary>
 Public Class StartTests
     Implements IDisposable
@@ -47,7 +47,7 @@ Public Class StartTests
                              messages += 1
                              f.Close()
                              frm.txPassword.Text = typed(1)
-                             GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.txPassword, {New KeyPressEventArgs(ChrW(13))})
+                             GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.txPassword, {New KeyPressEventArgs(ControlChars.Cr)})
                          End If
                      End Sub)
             frm.ShowDialog()
